@@ -316,6 +316,8 @@ Public Class ValneTra
         ' The designer leaves RefreshTimer enabled. Stopping it here means no tick touches dbcon
         ' until the timer is started again.
         RefreshTimer.Stop()
+        ' Joined here, not by Handles: Resize also fires inside InitializeComponent.
+        AddHandler Resize, AddressOf ValneTra_Move
     End Sub
 
     Private Sub Timer1_Tick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
@@ -347,10 +349,10 @@ Public Class ValneTra
     End Sub
 
     ''' <summary>
-    ''' Move also fires on minimize. The form and its dialogs go to the tray, and only the icon
-    ''' stays visible.
+    ''' Joined to Resize in ValneTra_Load, as Resize fires on minimize. The form and its dialogs go
+    ''' to the tray, and only the icon stays visible.
     ''' </summary>
-    Private Sub ValneTra_Move(ByVal Sender As Object, ByVal e As EventArgs) Handles Me.Move
+    Private Sub ValneTra_Move(ByVal Sender As Object, ByVal e As EventArgs)
         If WindowState = FormWindowState.Minimized Then
             Hide()
             AboutValnetra.Hide()
