@@ -80,7 +80,8 @@ Public Class ConnDialog
         ' unchanged.
         ValneTra.windowsopen -= 1
 
-        Me.Close()
+        ' Hidden, not closed (which disposes it): each refresh tick reads the host from IP.
+        Me.Hide()
 
     End Sub
 

@@ -88,6 +88,8 @@ Public Class ValneTra
                 SQLCPULAB.Text = SQLCPU.Value.ToString + " %"
                 TOTCPULab.Text = CPU.Value.ToString + " %"
             Catch ex As Exception
+                ' A reader left open by the failure would make every later query fail.
+                dbReader?.Close()
                 SQLCPU.Enabled = False
                 SQLCPU.Value = 0
                 CPU.Enabled = False
@@ -133,6 +135,7 @@ Public Class ValneTra
                 dbReader.Close()
                 ServerMemLab.Text = RAM.Value.ToString + "/" + RAM.Maximum.ToString + " MB"
             Catch ex As Exception
+                dbReader?.Close()
                 RAM.Value = 0
                 RAM.Enabled = False
                 ServerMemLab.Text = "N/A"
@@ -165,6 +168,7 @@ Public Class ValneTra
                 dbReader.Close()
                 BufferHitLab.Text = BufferHit.Value.ToString + " %"
             Catch ex As Exception
+                dbReader?.Close()
                 BufferHit.Value = 0
                 BufferHit.Enabled = False
                 BufferHitLab.Text = "N\A"
@@ -192,6 +196,7 @@ Public Class ValneTra
                 dbReader.Close()
                 LogHitLab.Text = LogHit.Value.ToString + " %"
             Catch ex As Exception
+                dbReader?.Close()
                 LogHit.Value = 0
                 LogHit.Enabled = False
                 LogHitLab.Text = "N\A"
@@ -232,6 +237,7 @@ Public Class ValneTra
                 ' case.
                 IndexScanLab.Text = IndexScanLab.Text + " Index searches per each full scan"
             Catch ex As Exception
+                dbReader?.Close()
                 IndexScanLab.Text = "N/A"
             End Try
         End If

@@ -7,17 +7,18 @@
 Module Ui
     Sub Run(ByVal body As Action)
         Dim failure As Exception = Nothing
-        Dim thread As New Threading.Thread(Sub()
-                                     Try
-                                         body()
-                                     Catch ex As Exception
-                                         failure = ex
-                                     Finally
-                                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                             f.Dispose()
-                                         Next
-                                     End Try
-                                 End Sub)
+        Dim thread As New Threading.Thread(
+            Sub()
+                Try
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                        f.Dispose()
+                    Next
+                End Try
+            End Sub)
         thread.SetApartmentState(Threading.ApartmentState.STA)
         thread.Start()
         thread.Join()
@@ -31,14 +32,15 @@ Module Ui
     Function Answering(ByVal button As String, ByVal action As Action) As List(Of String)
         Dim said As New List(Of String)
         Dim timer As New Timer With {.Interval = 100}
-        AddHandler timer.Tick, Sub()
-                                   For Each box As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       If box.GetType().Name = "MessageBoxForm" Then
-                                           said.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
-                                           box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
-                                       End If
-                                   Next
-                               End Sub
+        AddHandler timer.Tick,
+            Sub()
+                For Each box As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                    If box.GetType().Name = "MessageBoxForm" Then
+                        said.Add(CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                        box.Controls.OfType(Of Button)().First(Function(b) b.Text = button).PerformClick()
+                    End If
+                Next
+            End Sub
         timer.Start()
         Try
             action()
