@@ -1,12 +1,10 @@
 Public Class ConnectTests
-    Const Sql2008 = "Microsoft SQL Server 2008"
-
     <Fact>
     Sub ConnectOpensTheConnectionAndStartsTheRefresh()
         Server.WithState({}, Sub(state) Ui.Run(
             Sub()
                 Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Assert.Empty(Server.Connect(Sql2008, "localhost", Server.Password, "3"))
+                Assert.Empty(Server.Connect(Server.Sql2008, "localhost", Server.Password, "3"))
                 Assert.Equal(ConnectionState.Open, main.dbcon.State)
                 Assert.True(main.RefreshTimer.Enabled)
                 Assert.Equal(3, main.refreshrate)
@@ -19,10 +17,10 @@ Public Class ConnectTests
         Server.WithState({}, Sub(state) Ui.Run(
             Sub()
                 Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Dim said = Server.Connect(Sql2008, "localhost", Server.Password, "25")
+                Dim said = Server.Connect(Server.Sql2008, "localhost", Server.Password, "25")
                 Assert.Equal(10, main.refreshrate)
                 Assert.Contains("maximal value", said.Single())
-                said = Server.Connect(Sql2008, "localhost", Server.Password, "ab")
+                said = Server.Connect(Server.Sql2008, "localhost", Server.Password, "ab")
                 Assert.Equal(1, main.refreshrate)
                 Assert.Contains("minimal value", said.Single())
                 main.dbcon.Close()
@@ -35,9 +33,9 @@ Public Class ConnectTests
             Sub()
                 Dim forms = ValneTra.My.MyProject.Forms
                 Assert.Equal({"No valid product has been chosen"}, Server.Connect("Choose a product -->", "localhost", Server.Password))
-                Assert.Equal({"Ilegal Hostname or IP address"}, Server.Connect(Sql2008, "", Server.Password))
-                Assert.Equal({"Ilegal login credentials"}, Server.Connect(Sql2008, "localhost", ""))
-                Dim said = Server.Connect(Sql2008, "localhost", "wrong").Single()
+                Assert.Equal({"Ilegal Hostname or IP address"}, Server.Connect(Server.Sql2008, "", Server.Password))
+                Assert.Equal({"Ilegal login credentials"}, Server.Connect(Server.Sql2008, "localhost", ""))
+                Dim said = Server.Connect(Server.Sql2008, "localhost", "wrong").Single()
                 Assert.StartsWith("ValneTra could not connect to localhost", said)
                 Assert.Contains("Login failed for user 'monitor", said)
                 Assert.Equal(ConnectionState.Closed, forms.ValneTra.dbcon.State)

@@ -1,5 +1,4 @@
 Public Class RefreshTests
-    Const Sql2008 = "Microsoft SQL Server 2008"
     ReadOnly Counters As String() = {
         "counter|SQLServer:Memory Manager|Total Server Memory (KB)|1572864",
         "counter|SQLServer:Memory Manager|Target Server Memory (KB)|2097152",
@@ -27,7 +26,7 @@ Public Class RefreshTests
         Server.WithState(state, Sub(path) Ui.Run(
             Sub()
                 Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Server.Connect(Sql2008, "localhost", Server.Password)
+                Server.Connect(Server.Sql2008, "localhost", Server.Password)
                 Ui.Pump(1500)
                 Assert.Equal("Connected to localhost. Refreshing data in 120 Seconds.", main.StatusBarState.Text)
                 Assert.Equal({23, 40, 1536, 2048, 100, 100}, {main.SQLCPU.Value, main.CPU.Value, main.RAM.Value, main.RAM.Maximum, main.BufferHit.Value, main.LogHit.Value})
@@ -53,7 +52,7 @@ Public Class RefreshTests
         Server.WithState(state, Sub(path) Ui.Run(
             Sub()
                 Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Server.Connect(Sql2008, "localhost", Server.Password)
+                Server.Connect(Server.Sql2008, "localhost", Server.Password)
                 main.RefreshTimer.Stop()
                 main.CerbDrawPage()
                 ' Total memory above target fails after its query: the later panels still show.

@@ -2,6 +2,7 @@
 Module Server
     Public Const User = "monitor"
     Public Const Password = "Secret#1"
+    Public Const Sql2008 = "Microsoft SQL Server 2008"
 
     Sub WithState(ByVal lines As String(), ByVal body As Action(Of String))
         Dim path = IO.Path.GetTempFileName()
