@@ -25,18 +25,19 @@ Public Class ConnDialog
                 If (AuthCombo.SelectedIndex = 1 Or (UserName.TextLength > 0 And Password.TextLength > 0)) Then
 
                     ' 1 is SQL Server 2005 (SQL Native Client) and 2 is 2008 (Native Client 10.0),
-                    ' as set by ProductCombo_SelectedIndexChanged.
+                    ' as set by ProductCombo_SelectedIndexChanged. Typed values go in braces, with
+                    ' } doubled, so that a ; or = in them stays part of the value.
                     If ValneTra.cerb_mssqlver = 1 Then
                         If cerb_auth = 1 Then
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server=" & IP.Text & ";Database=master; Trusted_Connection=yes;"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Trusted_Connection=yes;"
                         Else
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server=" & IP.Text & ";Database=master; Uid=" & UserName.Text & " ;Pwd=" & Password.Text & ";"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Uid={" & UserName.Text.Replace("}", "}}") & "};Pwd={" & Password.Text.Replace("}", "}}") & "};"
                         End If
                     ElseIf ValneTra.cerb_mssqlver = 2 Then
                         If cerb_auth = 1 Then
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server=" & IP.Text & ";Database=master; Trusted_Connection=yes;"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Trusted_Connection=yes;"
                         Else
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server=" & IP.Text & ";Database=master; Uid=" & UserName.Text & " ;Pwd=" & Password.Text & ";"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Uid={" & UserName.Text.Replace("}", "}}") & "};Pwd={" & Password.Text.Replace("}", "}}") & "};"
                         End If
                     End If
                 Else

@@ -32,15 +32,15 @@ Public Class ValneTra
 
     Private Sub AboutVALNETRAToolStripMenuItem_Click(ByVal Sender As System.Object, _
                 ByVal e As System.EventArgs) Handles AboutVALNETRAToolStripMenuItem.Click
-        AboutValnetra.Visible = True
-        ' windowsopen works as a sum: ConnDialog adds 1 and AboutValnetra adds 2.
+        ' windowsopen works as a sum: ConnDialog adds 1 and AboutValnetra adds 2, once while open.
         ' NotifyIcon_MouseDoubleClick reads 1, 2 and 3 to decide which windows to show again.
-        windowsopen = windowsopen + 2
+        If Not AboutValnetra.Visible Then windowsopen = windowsopen + 2
+        AboutValnetra.Visible = True
     End Sub
 
     Private Sub ConnectToDatabaseToolStripMenuItem_Click(ByVal Sender As System.Object, _
                 ByVal e As System.EventArgs) Handles ConnectToDatabaseToolStripMenuItem.Click
-        windowsopen = windowsopen + 1
+        If Not ConnDialog.Visible Then windowsopen = windowsopen + 1
         ConnDialog.Visible = True
         ConnDialog.Focus()
     End Sub
@@ -149,7 +149,7 @@ Public Class ValneTra
             ' division truncates: 9985*100/10000 gives 99. A zero base raises an error and the
             ' catch shows N\A.
             dbcmd.CommandText = "select round((select max(cntr_value) from master..sysperfinfo where " & _
-        "(RTRIM(object_name) LIKE '%:Buffer Manager') and (RTRIM(counter_name) LIKE '%Buffer Cache Hit Ratio%'))*100/" & _
+        "(RTRIM(object_name) LIKE '%:Buffer Manager') and (RTRIM(counter_name) LIKE '%Buffer Cache Hit Ratio'))*100/" & _
         "(select max(cntr_value) from master..sysperfinfo where (RTRIM(object_name)" & _
         " LIKE '%:Buffer Manager') and " & _
         "(RTRIM(counter_name) LIKE '%Buffer Cache Hit Ratio Base%')),1)"
@@ -180,7 +180,7 @@ Public Class ValneTra
         If cerb_mssqlver = 1 Or cerb_mssqlver = 2 Then
             dbcmd.CommandText = "select round((select max(cntr_value) from master..sysperfinfo " & _
         "where (RTRIM(object_name) LIKE '%:Databases') and (RTRIM(counter_name) LIKE '%Log Ca" & _
-        "che Hit Ratio%'))*100/(select max(cntr_value) from master..sysperfinfo where " & _
+        "che Hit Ratio'))*100/(select max(cntr_value) from master..sysperfinfo where " & _
         "(RTRIM(object_name) LIKE '%:Databases') and (RTRIM(counter_name) LIKE '%Log Cache Hit Ratio Base%')),1)"
             Try
                 dbReader = dbcmd.ExecuteReader
@@ -248,9 +248,9 @@ Public Class ValneTra
         Try
             If cerb_mssqlver = 1 Or cerb_mssqlver = 2 Then
                 ' dbid > 4 leaves out master, tempdb, model and msdb. DENSE_RANK orders by
-                ' total_elapsed_time within each database, and ties can return more than ten rows
-                ' per database. The statement offsets are byte offsets into nvarchar text, hence
-                ' the /2, and an end offset of -1 means the end of the batch.
+                ' total_elapsed_time, longest first, within each database, and ties can return more
+                ' than ten rows per database. The statement offsets are byte offsets into nvarchar
+                ' text, hence the /2, and an end offset of -1 means the end of the batch.
                 adapter = New OdbcDataAdapter( _
                 "select coalesce(QUOTENAME(DB_NAME(t.dbid), '""'), '') + " & _
                 "N'.'+ QUOTENAME(OBJECT_SCHEMA_NAME(t.objectid, t.dbid), '""')" & _
@@ -260,7 +260,7 @@ Public Class ValneTra
                 "((CASE t.statement_end_offset WHEN -1 THEN DATALENGTH(t.text) " & _
                 "ELSE t.statement_end_offset END - t.statement_start_offset)/2) + 1) AS [SQL Statement] " & _
                 "from (select *, DENSE_RANK() OVER(PARTITION BY t.dbid " & _
-                "ORDER BY qs.total_elapsed_time) as rnk  from sys.dm_exec_query_stats as qs  " & _
+                "ORDER BY qs.total_elapsed_time DESC) as rnk  from sys.dm_exec_query_stats as qs  " & _
                 "cross apply sys.dm_exec_sql_text(qs.sql_handle) as t " & _
                 "where t.dbid > 4) as t where t.rnk <= 10 order by " & _
                 "t.total_physical_reads DESC,t.execution_count DESC", dbcon)

@@ -139,14 +139,16 @@ Friend Module Statements
 
     ''' <summary>
     ''' The statements of the databases past the system ones (dbid > N) ranked up to the limit by
-    ''' total_elapsed_time within their database (DENSE_RANK), by physical reads then executions.
+    ''' total_elapsed_time, ascending or DESC, within their database (DENSE_RANK), by physical reads
+    ''' then executions.
     ''' </summary>
     Private Function TopStatements(ByVal sql As String, ByVal state As ServerState) As Table
         Dim lowestSystemId = CInt(Regex.Match(sql, "t\.dbid > (\d+)").Groups(1).Value)
         Dim rankLimit = CInt(Regex.Match(sql, "t\.rnk <= (\d+)").Groups(1).Value)
+        Dim direction = If(Has(sql, "total_elapsed_time DESC)"), -1, 1)
         ' DBID DATABASE SCHEMA OBJECT EXECUTION_COUNT TOTAL_ELAPSED_TIME TOTAL_PHYSICAL_READS START END TEXT
         Dim stats = state.Rows("querystats").Where(Function(s) CInt(s(0)) > lowestSystemId).ToList()
-        Dim ranked = stats.Where(Function(s) stats.Where(Function(o) o(0) = s(0) AndAlso CLng(o(5)) < CLng(s(5))).Select(Function(o) o(5)).Distinct().Count() + 1 <= rankLimit)
+        Dim ranked = stats.Where(Function(s) stats.Where(Function(o) o(0) = s(0) AndAlso direction * CLng(o(5)) < direction * CLng(s(5))).Select(Function(o) o(5)).Distinct().Count() + 1 <= rankLimit)
         Dim result As New Table With {.Names = {"Full Object Name", "Number of Executions", "SQL Statement"}, .Numeric = {False, True, False}}
         For Each s In ranked.OrderByDescending(Function(o) CLng(o(6))).ThenByDescending(Function(o) CLng(o(4)))
             Dim name As String = Nothing

@@ -29,8 +29,8 @@ Public Class RefreshTests
                 Server.Connect(Server.Sql2008, "localhost", Server.Password)
                 Ui.Pump(1500)
                 Assert.Equal("Connected to localhost. Refreshing data in 120 Seconds.", main.StatusBarState.Text)
-                Assert.Equal({23, 40, 1536, 2048, 100, 100}, {main.SQLCPU.Value, main.CPU.Value, main.RAM.Value, main.RAM.Maximum, main.BufferHit.Value, main.LogHit.Value})
-                Assert.Equal({"23 %", "40 %", "1536/2048 MB", "100 %", "100 %", "1500 Index searches per each full scan"},
+                Assert.Equal({23, 40, 1536, 2048, 99, 87}, {main.SQLCPU.Value, main.CPU.Value, main.RAM.Value, main.RAM.Maximum, main.BufferHit.Value, main.LogHit.Value})
+                Assert.Equal({"23 %", "40 %", "1536/2048 MB", "99 %", "87 %", "1500 Index searches per each full scan"},
                              {main.SQLCPULAB.Text, main.TOTCPULab.Text, main.ServerMemLab.Text, main.BufferHitLab.Text, main.LogHitLab.Text, main.IndexScanLab.Text})
                 Assert.Equal(Color.LimeGreen, main.IndexScanLab.ForeColor)
                 Assert.Equal("""Sales"".""dbo"".""GetOrders"",120,SELECT * FROM Orders / ,300,UPDATE / ""Sales"".""dbo"".""AddOrder"",45,AN; INSERT INTO Orders", Cells(main.TopSQLView))
@@ -59,12 +59,26 @@ Public Class RefreshTests
                 Assert.Equal("N/A", main.ServerMemLab.Text)
                 Assert.Equal("N\A", main.BufferHitLab.Text)
                 Assert.False(main.BufferHit.Enabled)
-                Assert.Equal("100 %", main.LogHitLab.Text)
+                Assert.Equal("87 %", main.LogHitLab.Text)
                 Assert.Equal("500 Index searches per each full scan", main.IndexScanLab.Text)
                 Assert.Equal(Color.Red, main.IndexScanLab.ForeColor)
                 Server.Save(path, state.Select(Function(c) c.Replace("Full Scans/sec|1", "Full Scans/sec|0")).ToArray())
                 main.CerbDrawPage()
                 Assert.Equal("N/A", main.IndexScanLab.Text)
+                main.dbcon.Close()
+            End Sub))
+    End Sub
+
+    <Fact>
+    Sub TopStatementsAreTheTenLongestRunningOfEachDatabase()
+        Dim state = Enumerable.Range(1, 11).Select(Function(i) $"querystats|5|Sales|dbo|P{i}|1|{i * 1000}|{i}|0|-1|Q{i}").ToArray()
+        Server.WithState(state, Sub(path) Ui.Run(
+            Sub()
+                Dim main = ValneTra.My.MyProject.Forms.ValneTra
+                Server.Connect(Server.Sql2008, "localhost", Server.Password)
+                main.RefreshTimer.Stop()
+                main.CerbDrawPage()
+                Assert.Equal("Q11 Q10 Q9 Q8 Q7 Q6 Q5 Q4 Q3 Q2", String.Join(" ", From row In main.TopSQLView.Rows.Cast(Of DataGridViewRow)() Select row.Cells(2).Value))
                 main.dbcon.Close()
             End Sub))
     End Sub
