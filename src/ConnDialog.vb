@@ -25,19 +25,18 @@ Public Class ConnDialog
                 If (AuthCombo.SelectedIndex = 1 Or (UserName.TextLength > 0 And Password.TextLength > 0)) Then
 
                     ' 1 is SQL Server 2005 (SQL Native Client) and 2 is 2008 (Native Client 10.0),
-                    ' as set by ProductCombo_SelectedIndexChanged. Typed values go in braces, with
-                    ' } doubled, so that a ; or = in them stays part of the value.
+                    ' as set by ProductCombo_SelectedIndexChanged.
                     If ValneTra.cerb_mssqlver = 1 Then
                         If cerb_auth = 1 Then
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Trusted_Connection=yes;"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server=" & Braced(IP.Text) & ";Database=master; Trusted_Connection=yes;"
                         Else
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Uid={" & UserName.Text.Replace("}", "}}") & "};Pwd={" & Password.Text.Replace("}", "}}") & "};"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Native Client};Server=" & Braced(IP.Text) & ";Database=master; Uid=" & Braced(UserName.Text) & ";Pwd=" & Braced(Password.Text) & ";"
                         End If
                     ElseIf ValneTra.cerb_mssqlver = 2 Then
                         If cerb_auth = 1 Then
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Trusted_Connection=yes;"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server=" & Braced(IP.Text) & ";Database=master; Trusted_Connection=yes;"
                         Else
-                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server={" & IP.Text.Replace("}", "}}") & "};Database=master; Uid={" & UserName.Text.Replace("}", "}}") & "};Pwd={" & Password.Text.Replace("}", "}}") & "};"
+                            ValneTra.dbcon.ConnectionString = "Driver={SQL Server Native Client 10.0};Server=" & Braced(IP.Text) & ";Database=master; Uid=" & Braced(UserName.Text) & ";Pwd=" & Braced(Password.Text) & ";"
                         End If
                     End If
                 Else
@@ -85,6 +84,14 @@ Public Class ConnDialog
         Me.Hide()
 
     End Sub
+
+    ''' <summary>
+    ''' A typed connection-string value in braces, with } doubled, so that a ; or = in it stays
+    ''' part of the value.
+    ''' </summary>
+    Private Function Braced(ByVal value As String) As String
+        Return "{" & value.Replace("}", "}}") & "}"
+    End Function
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
