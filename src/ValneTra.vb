@@ -323,10 +323,10 @@ Public Class ValneTra
         ' until the timer is started again.
         RefreshTimer.Stop()
         ' Joined here, not by Handles: Resize also fires inside InitializeComponent.
-        AddHandler Resize, AddressOf ValneTra_Move
+        AddHandler Resize, AddressOf ValneTra_Resize
     End Sub
 
-    Private Sub Timer1_Tick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
+    Private Sub RefreshTimer_Tick(ByVal Sender As System.Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
         countdown = countdown - 1
         If countdown < 1 Then
             CerbDrawPage()
@@ -358,7 +358,7 @@ Public Class ValneTra
     ''' Joined to Resize in ValneTra_Load, as Resize fires on minimize. The form and its dialogs go
     ''' to the tray, and only the icon stays visible.
     ''' </summary>
-    Private Sub ValneTra_Move(ByVal Sender As Object, ByVal e As EventArgs)
+    Private Sub ValneTra_Resize(ByVal Sender As Object, ByVal e As EventArgs)
         If WindowState = FormWindowState.Minimized Then
             Hide()
             AboutValnetra.Hide()
