@@ -10,7 +10,6 @@ Public Class ConnDialog
 
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim localex As OdbcException
         Me.DialogResult = Windows.Forms.DialogResult.OK
         ' OdbcConnection rejects a new ConnectionString while open, so any earlier connection is
         ' closed first.
@@ -54,7 +53,7 @@ Public Class ConnDialog
 
         Try
             ValneTra.dbcon.Open()
-        Catch localex
+        Catch localex As OdbcException
             MsgBox("ValneTra could not connect to " & IP.Text & vbCrLf + vbCrLf + localex.Message, MsgBoxStyle.Critical)
             Exit Sub
         End Try
@@ -115,22 +114,21 @@ Public Class ConnDialog
             ' Any other product, including SQL Server 2000, leaves the version at 0, so OK is
             ' refused.
             ValneTra.cerb_mssqlver = 0
-            Call H_MsgBox()
+            Call AskToLearnMore()
 
         End If
     End Sub
 
-    Sub H_MsgBox()
+    Sub AskToLearnMore()
         Dim msg As String
-        Dim f_opt As Integer
-        Dim W_Shell
+        Dim answer As Integer
+        Dim objShell
 
-        W_Shell = CreateObject("Wscript.Shell")
+        objShell = CreateObject("Wscript.Shell")
         msg = "Sorry, PELDEVIO VALNETRA does not support " & ProductCombo.Text & " yet." & vbCrLf & "For the complete solution please try PELDEVIO CERBERUS™" & vbCrLf & "Would you like to know more?"
-        f_opt = MsgBox(msg, MsgBoxStyle.YesNo)
-        ' 6 is the Yes result of a YesNo message box.
-        If f_opt = 6 Then
-            W_Shell.Run("http://www.peldevio.example/productscerberus.shtml")
+        answer = MsgBox(msg, MsgBoxStyle.YesNo)
+        If answer = MsgBoxResult.Yes Then
+            objShell.Run("http://www.peldevio.example/productscerberus.shtml")
         End If
     End Sub
 
