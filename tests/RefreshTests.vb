@@ -13,6 +13,22 @@ Public Class RefreshTests
         Return String.Join(" / ", From row In grid.Rows.Cast(Of DataGridViewRow)() Select String.Join(",", From cell In row.Cells.Cast(Of DataGridViewCell)() Select Convert.ToString(cell.Value)))
     End Function
 
+    ''' <summary>
+    ''' Connects to the stand-in holding state, stops the timer, draws the page once, then checks
+    ''' the main form (with the state file's path, to change it) and disconnects.
+    ''' </summary>
+    Shared Sub DrawnOnce(ByVal state As String(), ByVal check As Action(Of ValneTra.ValneTra, String))
+        Server.WithState(state, Sub(path) Ui.Run(
+            Sub()
+                Dim main = ValneTra.My.MyProject.Forms.ValneTra
+                Server.Connect(Server.Sql2008, "localhost", Server.Password)
+                main.RefreshTimer.Stop()
+                main.CerbDrawPage()
+                check(main, path)
+                main.dbcon.Close()
+            End Sub))
+    End Sub
+
     <Fact>
     Sub EachTickCountsDownAndTheFirstFillsTheDashboard()
         Dim state = Counters.Concat({
@@ -49,12 +65,8 @@ Public Class RefreshTests
     <Fact>
     Sub FailedPanelsShowNotAvailableAndALowIndexRatioIsRed()
         Dim state = Counters.Select(Function(c) c.Replace("(KB)|1572864", "(KB)|3145728").Replace("ratio base|10000", "ratio base|0").Replace("Index Searches/sec|4500000", "Index Searches/sec|500").Replace("Full Scans/sec|3000", "Full Scans/sec|1")).ToArray()
-        Server.WithState(state, Sub(path) Ui.Run(
-            Sub()
-                Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Server.Connect(Server.Sql2008, "localhost", Server.Password)
-                main.RefreshTimer.Stop()
-                main.CerbDrawPage()
+        DrawnOnce(state,
+            Sub(main, path)
                 ' Total memory above target fails after its query: the later panels still show.
                 Assert.Equal("N/A", main.ServerMemLab.Text)
                 Assert.Equal("N\A", main.BufferHitLab.Text)
@@ -65,21 +77,15 @@ Public Class RefreshTests
                 Server.Save(path, state.Select(Function(c) c.Replace("Full Scans/sec|1", "Full Scans/sec|0")).ToArray())
                 main.CerbDrawPage()
                 Assert.Equal("N/A", main.IndexScanLab.Text)
-                main.dbcon.Close()
-            End Sub))
+            End Sub)
     End Sub
 
     <Fact>
     Sub TopStatementsAreTheTenLongestRunningOfEachDatabase()
         Dim state = Enumerable.Range(1, 11).Select(Function(i) $"querystats|5|Sales|dbo|P{i}|1|{i * 1000}|{i}|0|-1|Q{i}").ToArray()
-        Server.WithState(state, Sub(path) Ui.Run(
-            Sub()
-                Dim main = ValneTra.My.MyProject.Forms.ValneTra
-                Server.Connect(Server.Sql2008, "localhost", Server.Password)
-                main.RefreshTimer.Stop()
-                main.CerbDrawPage()
+        DrawnOnce(state,
+            Sub(main, path)
                 Assert.Equal("Q11 Q10 Q9 Q8 Q7 Q6 Q5 Q4 Q3 Q2", String.Join(" ", From row In main.TopSQLView.Rows.Cast(Of DataGridViewRow)() Select row.Cells(2).Value))
-                main.dbcon.Close()
-            End Sub))
+            End Sub)
     End Sub
 End Class
